@@ -21,9 +21,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub bt_connect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_connect.Click
-        Dim newevent As New IPEndPoint(Net.IPAddress.Parse(tb_ip.Text), CInt(Val(tb_port.Text)))
-
         If tb_ip.Text <> "" And tb_port.Text <> "" Then
+            Dim newevent As New IPEndPoint(Net.IPAddress.Parse(tb_ip.Text), CInt(Val(tb_port.Text)))
             TCP_client = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
             ' Disabled at once so a second click cannot start another socket while this connect is
             ' pending.

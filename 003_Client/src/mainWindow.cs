@@ -462,7 +462,7 @@ namespace Client
 					return;
 				}
            
-			if(rcv!=null)
+			if(!string.IsNullOrEmpty(rcv))
 			{
 				if (rcv[0]=='o')
 				{

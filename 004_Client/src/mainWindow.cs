@@ -537,16 +537,16 @@ namespace Client
                 {
                     client = new Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp);
                     IPEndPoint remoteEP = new IPEndPoint(IPAddress.Parse(tb_IP.Text), Int32.Parse(tb_Port.Text));
-                    client.BeginConnect(remoteEP, new AsyncCallback(connectCallback), client);
 
-                    // BeginConnect returns at once, so these controls change before the connection
-                    // is made. Connect failures show up in connectCallback.
+                    // These controls change before BeginConnect, so a refusal that connectCallback
+                    // reports at once is not overwritten. Connect failures show up there.
                     statusBar.Text = "Verbindung aufgebaut!";
                     gb_ioControlBox.Enabled = true;
                     bt_Disconnect.Enabled = true;
                     bt_Connect.Enabled = false;
                     // Every new connection resets the poll interval to 1000 ms.
                     intervall = 1000;
+                    client.BeginConnect(remoteEP, new AsyncCallback(connectCallback), client);
                 }
                 else statusBar.Text = "IP and Port needed!";
             }
