@@ -20,14 +20,22 @@ Partial Public Class FormTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If form.bt_disconnect.Enabled Then form.bt_disconnect.PerformClick()
+        ' A user's pause, in which the link's last callback runs before the form closes.
+        WaitFor(Function() True)
         form.Close()
         device.Stop()
     End Sub
 
-    ' Pumps the form's messages until the condition holds or five seconds have passed.
+    ' Pumps the form's messages until the condition holds or five seconds have passed, then for a
+    ' user's pause before the next step, in which answers and callbacks still on their way reach
+    ' the form.
     Private Function WaitFor(condition As Func(Of Boolean)) As Boolean
-        Dim until = Now.AddSeconds(5)
-        Do Until condition() Or Now > until
+        Dim until = Now.AddSeconds(5), held = False
+        Do While Now < until
+            If Not held AndAlso condition() Then
+                held = True
+                until = Now.AddMilliseconds(250)
+            End If
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop

@@ -466,7 +466,7 @@ namespace Client
 			{
 				if (rcv[0]=='o')
 				{
-					int tmp = int.Parse(rcv.Substring(7),System.Globalization.NumberStyles.HexNumber);
+					int tmp = int.Parse(rcv.Substring(7,1),System.Globalization.NumberStyles.HexNumber);
 
 					if ((tmp&0x01) == 1)
 						cb_Output0.Checked = true;
@@ -481,7 +481,7 @@ namespace Client
 
 				if (rcv[0]=='i')
 				{
-					int tmp = int.Parse(rcv.Substring(6),System.Globalization.NumberStyles.HexNumber);
+					int tmp = int.Parse(rcv.Substring(6,1),System.Globalization.NumberStyles.HexNumber);
 
 					if ((tmp&0x01) == 1)
 						cb_Input0.Checked = true;

@@ -1,4 +1,5 @@
 using System;
+using System.Net;
 using System.Net.Sockets;
 using System.Reflection;
 using System.Text;
@@ -35,6 +36,8 @@ namespace Client
 				Box(polling).Checked = false;
 			if (Field<Button>("bt_Disconnect").Enabled)
 				Click("bt_Disconnect");
+			// A user's pause, in which the link's last callback runs before the form closes.
+			WaitFor(() => true);
 			form.Close();
 			device.Stop();
 		}
@@ -50,12 +53,17 @@ namespace Client
 
 		void Click(string button) { Field<Button>(button).PerformClick(); }
 
-		// Pumps the form's messages until the condition holds or five seconds have passed.
+		// Pumps the form's messages until the condition holds or five seconds have passed, then
+		// for a user's pause before the next step, in which answers and callbacks still on their
+		// way reach the form.
 		static bool WaitFor(Func<bool> condition)
 		{
 			DateTime until = DateTime.Now.AddSeconds(5);
-			while (!condition() && DateTime.Now < until)
+			bool held = false;
+			while (DateTime.Now < until)
 			{
+				if (!held && (held = condition()))
+					until = DateTime.Now.AddMilliseconds(250);
 				Application.DoEvents();
 				System.Threading.Thread.Sleep(10);
 			}
@@ -108,7 +116,7 @@ namespace Client
 			Assert.True(Field<GroupBox>("gb_ioControlBox").Enabled);
 			Assert.Equal(ConnectedText, Text("statusBar"));
 			Click("bt_Disconnect");
-			Assert.True(Unconnected());
+			Assert.True(WaitFor(Unconnected));
 			Assert.Equal(ClosedText, Text("statusBar"));
 
 			Connect();
@@ -142,6 +150,21 @@ namespace Client
 			Request("GET /outputaccess1?PW=pw&State=ON&");
 			Click("bt_Readall_Outputs");
 			Assert.True(WaitFor(() => Box("cb_Output1").Checked && !Box("cb_Output0").Checked));
+
+			// Two answers that reach the form in one read, from a listener on the device's port.
+			Click("bt_Disconnect");
+			Assert.True(WaitFor(Unconnected));
+			device.Stop();
+			var listener = new TcpListener(IPAddress.Loopback, port);
+			listener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, true);
+			listener.Start();
+			Connect();
+			using (Socket link = listener.AcceptSocket())
+			{
+				link.Send(Encoding.ASCII.GetBytes("output;1output;1"));
+				Assert.True(WaitFor(() => Box("cb_Output0").Checked && !Box("cb_Output1").Checked));
+			}
+			listener.Stop();
 		}
 
 		[Fact]

@@ -474,10 +474,10 @@ namespace Client
                     if (rcv[0] == 'o')
                     {
                         // Replies are told apart by their first character. For 'o' the first seven
-                        // characters are skipped and the rest is read as hex. Bit 0 maps to Output
-                        // 0 and bit 1 to Output 1, so a tail of 3 checks both and 2 checks only
-                        // Output 1.
-                        int outputdata = Int32.Parse(rcv.Substring(7), NumberStyles.HexNumber);
+                        // characters are skipped and the next one is read as hex. Bit 0 maps to
+                        // Output 0 and bit 1 to Output 1, so a digit of 3 checks both and 2 checks
+                        // only Output 1.
+                        int outputdata = Int32.Parse(rcv.Substring(7, 1), NumberStyles.HexNumber);
                         // Setting Checked raises CheckedChanged when the state differs, so this
                         // also sends a set command for that output.
                         if ((outputdata & 1) == 1) cb_Output0.Checked = true;
@@ -489,7 +489,7 @@ namespace Client
                     {
                         // Input replies carry a six-character prefix; bits 0 and 1 map to Input 0
                         // and Input 1 as above.
-                        int inputdata = Int32.Parse(rcv.Substring(6), NumberStyles.HexNumber);
+                        int inputdata = Int32.Parse(rcv.Substring(6, 1), NumberStyles.HexNumber);
                         if ((inputdata & 1) == 1) cb_Input0.Checked = true;
                         else cb_Input0.Checked = false;
                         if ((inputdata & 2) == 2) cb_Input1.Checked = true;
