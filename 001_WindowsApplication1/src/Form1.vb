@@ -84,13 +84,14 @@ Public Class Form1
 
     Private Sub bt_connect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_connect.Click
         If tb_ip.Text <> "" And tb_port.Text <> "" Then 'Connectbutton nur freilassen, wenn IP und Port stimmen
-            Dim IPlocalEndPoint As New IPEndPoint(IPAddress.Parse(tb_ip.Text), CInt(Val(tb_port.Text)))
             TCP_client = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
 
             bt_connect.Enabled = False
             Try
+                Dim IPlocalEndPoint As New IPEndPoint(IPAddress.Parse(tb_ip.Text), CInt(Val(tb_port.Text)))
                 TCP_client.BeginConnect(IPlocalEndPoint, AddressOf callback_connect, TCP_client)
             Catch ex As Exception
+                closeconnections()
             End Try
 
 
@@ -99,14 +100,14 @@ Public Class Form1
     End Sub
 
     Private Sub callback_connect(ByVal ar As System.IAsyncResult)
-        Me.Invoke(connectenable) 'Verbindungsbutton auf enabled=false, geschieht im hauptthread
         connection_ar = ar
         Try
             TCP_client.EndConnect(ar)
+            Me.Invoke(connectenable) 'Verbindungsbutton auf enabled=false, geschieht im hauptthread
             TCP_client.BeginReceive(receivebuffer, 0, 512, SocketFlags.None, AddressOf callback_readdata, TCP_client)
         Catch ex As Exception
             closeconnections()
-            StatusBar1.Text = "error on connecting"
+            Me.Invoke(New MethodInvoker(Sub() StatusBar1.Text = "error on connecting"))
         End Try
 
     End Sub
@@ -135,43 +136,46 @@ Public Class Form1
                     closeconnections()
                 End Try
 
-                commandstring = Mid(temps, 1, 1) ' aktuelle Commandoart aufspalten
-                If commandstring = "i" Then
-                    If (CLng(Val(Mid(temps, 7, 1))) And 1) = 1 Then
-                        IOState.inputstate0 = True
-                    Else
-                        IOState.inputstate0 = False
-                    End If
-                    If (CLng(Val(Mid(temps, 7, 1))) And 2) = 2 Then
-                        IOState.inputstate1 = True
-                    Else
-                        IOState.inputstate1 = False
-                    End If
-                ElseIf commandstring = "o" Then
-                    If (CLng(Val(Mid(temps, 8, 1))) And 1) = 1 Then
-                        IOState.outputstate0 = True
-                    Else
-                        IOState.outputstate0 = False
-                    End If
-                    If (CLng(Val(Mid(temps, 8, 1))) And 2) = 2 Then
-                        IOState.outputstate1 = True
-                    Else
-                        IOState.outputstate1 = False
-                    End If
-                ElseIf commandstring = "c" Then
-                    If Mid(temps, 8, 1) = "0" Then
-                        IOState.countervalue0 = CLng(Mid(temps, 10))
-                    End If
-                    If Mid(temps, 8, 1) = "1" Then
-                        IOState.countervalue1 = CLng(Mid(temps, 10))
-                    End If
-                    If Mid(temps, 8, 1) = ";" Then
-                        Dim un As Object = InStr(9, temps, ";")
-                        IOState.countervalue0 = CLng(Val(Mid(temps, 9, CInt(un - 9))))
-                        IOState.countervalue1 = CLng(Val(Mid(temps, un + 1, CInt(Len(temps) - un - 1))))
+                ' Replies that came in one read are taken one by one.
+                For Each temps In System.Text.RegularExpressions.Regex.Split(temps, "(?=input|output|counter)")
+                    commandstring = Mid(temps, 1, 1) ' aktuelle Commandoart aufspalten
+                    If commandstring = "i" Then
+                        If (CLng(Val(Mid(temps, 7, 1))) And 1) = 1 Then
+                            IOState.inputstate0 = True
+                        Else
+                            IOState.inputstate0 = False
+                        End If
+                        If (CLng(Val(Mid(temps, 7, 1))) And 2) = 2 Then
+                            IOState.inputstate1 = True
+                        Else
+                            IOState.inputstate1 = False
+                        End If
+                    ElseIf commandstring = "o" Then
+                        If (CLng(Val(Mid(temps, 8, 1))) And 1) = 1 Then
+                            IOState.outputstate0 = True
+                        Else
+                            IOState.outputstate0 = False
+                        End If
+                        If (CLng(Val(Mid(temps, 8, 1))) And 2) = 2 Then
+                            IOState.outputstate1 = True
+                        Else
+                            IOState.outputstate1 = False
+                        End If
+                    ElseIf commandstring = "c" Then
+                        If Mid(temps, 8, 1) = "0" Then
+                            IOState.countervalue0 = CLng(Mid(temps, 10))
+                        End If
+                        If Mid(temps, 8, 1) = "1" Then
+                            IOState.countervalue1 = CLng(Mid(temps, 10))
+                        End If
+                        If Mid(temps, 8, 1) = ";" Then
+                            Dim un As Object = InStr(9, temps, ";")
+                            IOState.countervalue0 = CLng(Val(Mid(temps, 9, CInt(un - 9))))
+                            IOState.countervalue1 = CLng(Val(Mid(temps, un + 1)))
 
+                        End If
                     End If
-                End If
+                Next
 
             End If
 
@@ -275,7 +279,7 @@ Public Class Form1
     End Sub
 
     Private Sub tb_interval_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tb_interval.TextChanged
-        Timer_polling.Interval = CInt(Val(tb_interval.Text))
+        If Val(tb_interval.Text) >= 1 Then Timer_polling.Interval = CInt(Val(tb_interval.Text))
     End Sub
 
     Private Sub bt_disconnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_disconnect.Click

@@ -12,6 +12,8 @@ Partial Public Class FormTests
     Private ReadOnly form As New Form1
 
     Public Sub New()
+        ' A control changed off the form's thread then throws.
+        Control.CheckForIllegalCrossThreadCalls = True
         form.Show()
         form.tb_ip.Text = "127.0.0.1"
         form.tb_port.Text = CStr(port)
@@ -72,6 +74,14 @@ Partial Public Class FormTests
         form.bt_connect.PerformClick()
         Assert.True(form.bt_connect.Enabled)
         Assert.False(form.gb_io.Enabled)
+        form.tb_ip.Text = "localhost"
+        Using closer As New Timer With {.Interval = 500, .Enabled = True}
+            ' 002 tells why in a message box, which this closes.
+            AddHandler closer.Tick, Sub() If Application.OpenForms.Count > 1 Then Application.OpenForms(1).Close()
+            form.bt_connect.PerformClick()
+        End Using
+        Assert.True(form.bt_connect.Enabled)
+        Assert.Equal(Unconnected, Status())
 
         form.tb_ip.Text = "127.0.0.1"
         Connect()
@@ -184,5 +194,29 @@ Partial Public Class FormTests
         device.Inputs = 0
         device.Inputs = 1
         Assert.True(Shows(2, 1))
+
+        ' The answers to one tick's polls, which reach the form in one read, from a listener on
+        ' the device's port.
+        form.bt_disconnect.PerformClick()
+        Assert.True(WaitFor(Function() form.bt_connect.Enabled))
+        device.Stop()
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, port)
+        listener.Server.SetSocketOption(Net.Sockets.SocketOptionLevel.Socket, Net.Sockets.SocketOptionName.ReuseAddress, True)
+        listener.Start()
+        Connect()
+        Using link = listener.AcceptSocket()
+            link.Send(Text.Encoding.ASCII.GetBytes("input;2output;2counter;4;5"))
+            Assert.True(Shows(4, 5))
+        End Using
+        listener.Stop()
+        Assert.False(form.cb_input0.Checked Or form.cb_output0.Checked)
+        Assert.True(form.cb_input1.Checked And form.cb_Output1.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub IntervalOfZeroOrLessKeepsTheLast()
+        form.tb_interval.Text = "40"
+        form.tb_interval.Text = "0"
+        Assert.Equal(40.0, form.timer_polling.Interval)
     End Sub
 End Class

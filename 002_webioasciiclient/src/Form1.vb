@@ -22,12 +22,12 @@ Partial Public Class Form1
 
     Private Sub bt_connect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_connect.Click
         If tb_ip.Text <> "" And tb_port.Text <> "" Then
-            Dim newevent As New IPEndPoint(Net.IPAddress.Parse(tb_ip.Text), CInt(Val(tb_port.Text)))
             TCP_client = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
             ' Disabled at once so a second click cannot start another socket while this connect is
             ' pending.
             bt_connect.Enabled = False
             Try
+                Dim newevent As New IPEndPoint(Net.IPAddress.Parse(tb_ip.Text), CInt(Val(tb_port.Text)))
                 TCP_client.BeginConnect(newevent, AddressOf callback_connect, TCP_client)
             Catch exce As Exception
                 closeconnections()
@@ -42,6 +42,11 @@ Partial Public Class Form1
     ''' switches it back.
     ''' </summary>
     Private Sub callback_connect(ByVal ar As IAsyncResult)
+        ' Socket callbacks come on a pool thread; the form's controls are changed on its own thread.
+        If InvokeRequired Then
+            Invoke(New AsyncCallback(AddressOf callback_connect), ar)
+            Exit Sub
+        End If
         bt_connect.Enabled = False
         gb_io.Enabled = True
         bt_disconnect.Enabled = True
@@ -70,6 +75,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub callback_readdata(ByVal ar As IAsyncResult)
+        If InvokeRequired Then
+            Invoke(New AsyncCallback(AddressOf callback_readdata), ar)
+            Exit Sub
+        End If
         Dim readbytes As Integer
         If TCP_client.Connected Then
             Try
@@ -82,9 +91,9 @@ Partial Public Class Form1
             If readbytes = 0 Then
                 closeconnections()
             Else
-                ' The whole buffer is decoded, so it must happen before the clear and the next
-                ' BeginReceive reuse it.
-                Dim readdata As String = Encoding.ASCII.GetString(receivebuffer, 0, receivebuffer.Length)
+                ' The bytes read are decoded before the clear and the next BeginReceive reuse the
+                ' buffer.
+                Dim readdata As String = Encoding.ASCII.GetString(receivebuffer, 0, readbytes)
                 Dim status As String
                 Dim pos As Object
                 ' Zeroed so that bytes from a longer earlier reply do not show behind a shorter
@@ -97,47 +106,50 @@ Partial Public Class Form1
                 End Try
 
 
-                ' The first character picks the reply kind: "i" inputs, "o" outputs, "c" counters.
-                status = Mid(readdata, 1, 1)
+                ' Replies that came in one read are taken one by one.
+                For Each readdata In System.Text.RegularExpressions.Regex.Split(readdata, "(?=input|output|counter)")
+                    ' The first character picks the reply kind: "i" inputs, "o" outputs, "c" counters.
+                    status = Mid(readdata, 1, 1)
 
-                If status = "i" Then
-                    ' Character 7 is a digit with bit 0 for input 0 and bit 1 for input 1; "3"
-                    ' sets both and "2" only input 1.
-                    If (Val(Mid(readdata, 7, 1)) And 1) = 1 Then
-                        cb_input0.Checked = True
-                    Else : cb_input0.Checked = False
-                    End If
-
-                    If (Val(Mid(readdata, 7, 1)) And 2) = 2 Then
-                        cb_input1.Checked = True
-                    Else : cb_input1.Checked = False
-                    End If
-                Else
-                    If (status = "o") Then
-                        If (Val(Mid(readdata, 8, 1)) And 1) = 1 Then
-                            cb_output0.Checked = True
-                        Else : cb_output0.Checked = False
+                    If status = "i" Then
+                        ' Character 7 is a digit with bit 0 for input 0 and bit 1 for input 1; "3"
+                        ' sets both and "2" only input 1.
+                        If (Val(Mid(readdata, 7, 1)) And 1) = 1 Then
+                            cb_input0.Checked = True
+                        Else : cb_input0.Checked = False
                         End If
-                        If (Val(Mid(readdata, 8, 1)) And 2) = 2 Then
-                            cb_output1.Checked = True
-                        Else : cb_output1.Checked = False
+
+                        If (Val(Mid(readdata, 7, 1)) And 2) = 2 Then
+                            cb_input1.Checked = True
+                        Else : cb_input1.Checked = False
                         End If
                     Else
-                        If (status = "c") Then
-                            ' Character 8 names the counter, and its value runs from character 10
-                            ' to the end.
-                            If Mid(readdata, 8, 1) = "0" Then tb_counter0.Text = Mid(readdata, 10)
-                            If Mid(readdata, 8, 1) = "1" Then tb_counter1.Text = Mid(readdata, 10)
-                            ' A ";" at character 8 means both counters; if the next ";" is at 11,
-                            ' counter 0 is characters 9 to 10.
-                            If Mid(readdata, 8, 1) = ";" Then
-                                pos = InStr(9, readdata, ";")
-                                tb_counter0.Text = Mid(readdata, 9, pos - 9)
-                                tb_counter1.Text = Mid(readdata, pos + 1, Len(readdata) - pos - 1)
+                        If (status = "o") Then
+                            If (Val(Mid(readdata, 8, 1)) And 1) = 1 Then
+                                cb_output0.Checked = True
+                            Else : cb_output0.Checked = False
+                            End If
+                            If (Val(Mid(readdata, 8, 1)) And 2) = 2 Then
+                                cb_output1.Checked = True
+                            Else : cb_output1.Checked = False
+                            End If
+                        Else
+                            If (status = "c") Then
+                                ' Character 8 names the counter, and its value runs from character 10
+                                ' to the end.
+                                If Mid(readdata, 8, 1) = "0" Then tb_counter0.Text = Mid(readdata, 10)
+                                If Mid(readdata, 8, 1) = "1" Then tb_counter1.Text = Mid(readdata, 10)
+                                ' A ";" at character 8 means both counters; if the next ";" is at 11,
+                                ' counter 0 is characters 9 to 10, and counter 1 runs to the end.
+                                If Mid(readdata, 8, 1) = ";" Then
+                                    pos = InStr(9, readdata, ";")
+                                    tb_counter0.Text = Mid(readdata, 9, pos - 9)
+                                    tb_counter1.Text = Mid(readdata, pos + 1)
+                                End If
                             End If
                         End If
                     End If
-                End If
+                Next
             End If
         End If
     End Sub

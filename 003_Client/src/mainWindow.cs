@@ -431,6 +431,11 @@ namespace Client
 
 		private void sendCallback(IAsyncResult ar)
 		{
+			if (InvokeRequired)
+			{
+				Invoke(new AsyncCallback(sendCallback), ar);
+				return;
+			}
 			try
 			{
 				Socket handler = (Socket) ar.AsyncState;
@@ -444,11 +449,16 @@ namespace Client
 
 		private void receiveCallback(IAsyncResult ar)
 		{
+			if (InvokeRequired)
+			{
+				Invoke(new AsyncCallback(receiveCallback), ar);
+				return;
+			}
 			int bytesRead;
 			try
 			{
-				bytesRead = client.EndReceive(ar);
 				rcv = System.String.Empty;
+				bytesRead = client.EndReceive(ar);
 				rcv = System.Text.Encoding.ASCII.GetString(buffer,0,bytesRead);
 				client.BeginReceive(buffer,0,255,SocketFlags.None, new AsyncCallback(receiveCallback), client);
 			}
@@ -464,51 +474,60 @@ namespace Client
            
 			if(!string.IsNullOrEmpty(rcv))
 			{
-				if (rcv[0]=='o')
+				// A reply too short or not hex for its kind is dropped.
+				try
 				{
-					int tmp = int.Parse(rcv.Substring(7,1),System.Globalization.NumberStyles.HexNumber);
+					if (rcv[0]=='o')
+					{
+						int tmp = int.Parse(rcv.Substring(7,1),System.Globalization.NumberStyles.HexNumber);
 
-					if ((tmp&0x01) == 1)
-						cb_Output0.Checked = true;
-					else
-						cb_Output0.Checked = false;
+						if ((tmp&0x01) == 1)
+							cb_Output0.Checked = true;
+						else
+							cb_Output0.Checked = false;
 
-					if ((tmp&0x02) == 2)
-						cb_Output1.Checked = true;
-					else
-						cb_Output1.Checked = false;
+						if ((tmp&0x02) == 2)
+							cb_Output1.Checked = true;
+						else
+							cb_Output1.Checked = false;
+					}
+
+					if (rcv[0]=='i')
+					{
+						int tmp = int.Parse(rcv.Substring(6,1),System.Globalization.NumberStyles.HexNumber);
+
+						if ((tmp&0x01) == 1)
+							cb_Input0.Checked = true;
+						else
+							cb_Input0.Checked = false;
+
+						if ((tmp&0x02) == 2)
+							cb_Input1.Checked = true;
+						else
+							cb_Input1.Checked = false;
+					}
+
+					if (rcv[0]=='c')
+					{
+						if (rcv[7] == '0')
+							tb_Counter0.Text = rcv.Substring(9);
+						if (rcv[7] == '1')
+							tb_Counter1.Text = rcv.Substring(9);
+						if (rcv[7] == ';')
+							readAndClearCounter(rcv.Substring(8));
+
+					}
 				}
-
-				if (rcv[0]=='i')
+				catch(Exception)
 				{
-					int tmp = int.Parse(rcv.Substring(6,1),System.Globalization.NumberStyles.HexNumber);
-
-					if ((tmp&0x01) == 1)
-						cb_Input0.Checked = true;
-					else
-						cb_Input0.Checked = false;
-
-					if ((tmp&0x02) == 2)
-						cb_Input1.Checked = true;
-					else
-						cb_Input1.Checked = false;
-				}
-
-				if (rcv[0]=='c')
-				{
-					if (rcv[7] == '0')
-						tb_Counter0.Text = rcv.Substring(9);
-					if (rcv[7] == '1')
-						tb_Counter1.Text = rcv.Substring(9);
-					if (rcv[7] == ';')
-						readAndClearCounter(rcv.Substring(8));
-
 				}
 			}
 		}
 
 		private void timer_handler(object sender, EventArgs e)
 		{
+			if (!client.Connected)
+				return;
 			if (sender == counter)
 				bt_Readall_Counter_Click(sender,e);
 			if (sender == outputs)
@@ -519,6 +538,11 @@ namespace Client
 
 		private void connectCallback(IAsyncResult ar)
 		{
+			if (InvokeRequired)
+			{
+				Invoke(new AsyncCallback(connectCallback), ar);
+				return;
+			}
 			try
 			{
 				client = (Socket) ar.AsyncState;
@@ -543,8 +567,8 @@ namespace Client
 			{
 				if((tb_IP.Text != "")&&(tb_Port.Text != ""))
 				{
-					client = new Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp);
 					IPEndPoint serverAdress = new IPEndPoint(IPAddress.Parse(tb_IP.Text),int.Parse(tb_Port.Text));
+					client = new Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp);
 					client.BeginConnect(serverAdress, new AsyncCallback(connectCallback), client);
 				}
 				else
@@ -552,7 +576,7 @@ namespace Client
 					statusBar.Text = "IP and Port needed!";
 				}
 			}
-			catch(SocketException)
+			catch(Exception)
 			{
 				statusBar.Text = "Connection not possible!";
 			}
@@ -563,7 +587,8 @@ namespace Client
 		{
 			try
 			{
-				client.Shutdown(SocketShutdown.Both);
+				if (client.Connected)
+					client.Shutdown(SocketShutdown.Both);
 				client.Close();
 
 				statusBar.Text = "Disconnected!";

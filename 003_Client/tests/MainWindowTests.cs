@@ -22,6 +22,8 @@ namespace Client
 
 		public MainWindowTests()
 		{
+			// A control changed off the form's thread then throws.
+			Control.CheckForIllegalCrossThreadCalls = true;
 			port = device.Start(DevicePort);
 			form.Show();
 			Field<TextBox>("tb_IP").Text = "127.0.0.1";
@@ -110,6 +112,10 @@ namespace Client
 			Click("bt_Connect");
 			Assert.Equal("IP and Port needed!", Text("statusBar"));
 			Assert.True(Unconnected());
+			Field<TextBox>("tb_IP").Text = "localhost";
+			Click("bt_Connect");
+			Assert.Equal("Connection not possible!", Text("statusBar"));
+			Assert.True(Unconnected());
 
 			Field<TextBox>("tb_IP").Text = "127.0.0.1";
 			Connect();
@@ -131,6 +137,7 @@ namespace Client
 			device.Stop();
 			Click("bt_Connect");
 			Assert.True(WaitFor(() => Text("statusBar") == "Error by connecting!"));
+			Assert.True(Unconnected());
 		}
 
 		[Fact]
@@ -238,6 +245,14 @@ namespace Client
 			device.Inputs = 0;
 			device.Inputs = 1;
 			Assert.True(Shows(2, 1));
+
+			// Polls that fall while the link is down send nothing, and go on after a reconnect.
+			Click("bt_Disconnect");
+			Assert.True(WaitFor(Unconnected));
+			Connect();
+			device.Inputs = 0;
+			device.Inputs = 1;
+			Assert.True(Shows(3, 1));
 		}
 
 		[Fact]

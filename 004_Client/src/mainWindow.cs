@@ -437,6 +437,8 @@ namespace Client
         }
         private void sendCallback(IAsyncResult ar)
         {
+            // Callbacks run on a pool thread; the form's controls are changed on its own thread.
+            if (InvokeRequired) { Invoke(new AsyncCallback(sendCallback), ar); return; }
             try
             {
                 Socket conn = (Socket)ar.AsyncState;
@@ -449,11 +451,12 @@ namespace Client
         //Receive data calls calls receiveCallback when successfull
         private void receiveCallback(IAsyncResult ar)
         {
+            if (InvokeRequired) { Invoke(new AsyncCallback(receiveCallback), ar); return; }
             int rcv_error;
             try
             {
-                rcv_error = client.EndReceive(ar);
                 rcv = string.Empty;
+                rcv_error = client.EndReceive(ar);
                 rcv = Encoding.ASCII.GetString(buffer, 0, rcv_error);
                 // The receive is re-armed before parsing so the next reply is caught. At most 255
                 // bytes of the 256-byte buffer are filled per read.
@@ -471,53 +474,60 @@ namespace Client
             {
                 if (!string.IsNullOrEmpty(rcv))
                 {
-                    if (rcv[0] == 'o')
+                    // A reply too short or not hex for its kind is dropped.
+                    try
                     {
-                        // Replies are told apart by their first character. For 'o' the first seven
-                        // characters are skipped and the next one is read as hex. Bit 0 maps to
-                        // Output 0 and bit 1 to Output 1, so a digit of 3 checks both and 2 checks
-                        // only Output 1.
-                        int outputdata = Int32.Parse(rcv.Substring(7, 1), NumberStyles.HexNumber);
-                        // Setting Checked raises CheckedChanged when the state differs, so this
-                        // also sends a set command for that output.
-                        if ((outputdata & 1) == 1) cb_Output0.Checked = true;
-                        else cb_Output0.Checked = false;
-                        if ((outputdata & 2) == 2) cb_Output1.Checked = true;
-                        else cb_Output1.Checked = false;
+                        if (rcv[0] == 'o')
+                        {
+                            // Replies are told apart by their first character. For 'o' the first seven
+                            // characters are skipped and the next one is read as hex. Bit 0 maps to
+                            // Output 0 and bit 1 to Output 1, so a digit of 3 checks both and 2 checks
+                            // only Output 1.
+                            int outputdata = Int32.Parse(rcv.Substring(7, 1), NumberStyles.HexNumber);
+                            // Setting Checked raises CheckedChanged when the state differs, so this
+                            // also sends a set command for that output.
+                            if ((outputdata & 1) == 1) cb_Output0.Checked = true;
+                            else cb_Output0.Checked = false;
+                            if ((outputdata & 2) == 2) cb_Output1.Checked = true;
+                            else cb_Output1.Checked = false;
+                        }
+                        if (rcv[0] == 'i')
+                        {
+                            // Input replies carry a six-character prefix; bits 0 and 1 map to Input 0
+                            // and Input 1 as above.
+                            int inputdata = Int32.Parse(rcv.Substring(6, 1), NumberStyles.HexNumber);
+                            if ((inputdata & 1) == 1) cb_Input0.Checked = true;
+                            else cb_Input0.Checked = false;
+                            if ((inputdata & 2) == 2) cb_Input1.Checked = true;
+                            else cb_Input1.Checked = false;
+                        }
+                        if (rcv[0] == 'c')
+                        {
+                            // The character at index 7 picks the counter, and its value starts at
+                            // index 9.
+                            if (rcv[7] == '0') tb_Counter0.Text = rcv.Substring(9);
+                            if (rcv[7] == '1') tb_Counter1.Text = rcv.Substring(9);
+                            // A ';' there goes to readAndClearCounter with everything after it.
+                            if (rcv[7] == ';')
+                                readAndClearCounter(rcv.Substring(8));
+                        }
                     }
-                    if (rcv[0] == 'i')
-                    {
-                        // Input replies carry a six-character prefix; bits 0 and 1 map to Input 0
-                        // and Input 1 as above.
-                        int inputdata = Int32.Parse(rcv.Substring(6, 1), NumberStyles.HexNumber);
-                        if ((inputdata & 1) == 1) cb_Input0.Checked = true;
-                        else cb_Input0.Checked = false;
-                        if ((inputdata & 2) == 2) cb_Input1.Checked = true;
-                        else cb_Input1.Checked = false;
-                    }
-                    if (rcv[0] == 'c')
-                    {
-                        // The character at index 7 picks the counter, and its value starts at
-                        // index 9.
-                        if (rcv[7] == '0') tb_Counter0.Text = rcv.Substring(9);
-                        if (rcv[7] == '1') tb_Counter1.Text = rcv.Substring(9);
-                        // A ';' there goes to readAndClearCounter with everything after it.
-                        if (rcv[7] == ';')
-                            readAndClearCounter(rcv.Substring(8));
-                    }
+                    catch (System.Exception excep) { }
                 }
             }
         }
         private void timer_handler(Object sender, EventArgs e)
         {
             // One handler serves all three timers, so the sender's identity picks the request to
-            // repeat.
+            // repeat. Nothing is sent while the link is down.
+            if (!client.Connected) return;
             if (sender == counter) bt_Readall_Counter_Click(sender, e);
             if (sender == outputs) bt_Readall_Outputs_Click(sender, e);
             if (sender == inputs) bt_Readall_Inputs_Click(sender, e);
         }
         private void connectCallback(IAsyncResult ar)
         {
+            if (InvokeRequired) { Invoke(new AsyncCallback(connectCallback), ar); return; }
             try
             {
                 client = (Socket)ar.AsyncState;
@@ -525,7 +535,7 @@ namespace Client
                 // Receiving starts only once the connection has completed.
                 client.BeginReceive(buffer, 0, 255, SocketFlags.None, new AsyncCallback(receiveCallback), client);
             }
-            catch (System.Exception excep) { statusBar.Text = "Error by connecting!"; }
+            catch (System.Exception excep) { disconnect(); statusBar.Text = "Error by connecting!"; }
         }
         //Connection Control//
         private void bt_Connect_Click(object sender, System.EventArgs e)
@@ -535,8 +545,8 @@ namespace Client
                 // The port field must read exactly "80"; any other text is refused here.
                 if ((tb_IP.Text != "") && (tb_Port.Text == "80"))
                 {
-                    client = new Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp);
                     IPEndPoint remoteEP = new IPEndPoint(IPAddress.Parse(tb_IP.Text), Int32.Parse(tb_Port.Text));
+                    client = new Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp);
 
                     // These controls change before BeginConnect, so a refusal that connectCallback
                     // reports at once is not overwritten. Connect failures show up there.
@@ -550,15 +560,15 @@ namespace Client
                 }
                 else statusBar.Text = "IP and Port needed!";
             }
-            catch (System.Net.Sockets.SocketException) { statusBar.Text = "Connection not possible!"; }
+            catch (System.Exception excep) { statusBar.Text = "Connection not possible!"; }
         }
         private void disconnect()
         {
             try
             {
-                // Both directions are shut down before the socket is closed. On failure the
-                // controls keep their connected state.
-                client.Shutdown(SocketShutdown.Both);
+                // Both directions of a connected socket are shut down before it is closed. On
+                // failure the controls keep their connected state.
+                if (client.Connected) client.Shutdown(SocketShutdown.Both);
                 client.Close();
                 statusBar.Text = "Connection closed!";
                 gb_ioControlBox.Enabled = false;
