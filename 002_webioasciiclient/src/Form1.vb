@@ -91,14 +91,10 @@ Partial Public Class Form1
             If readbytes = 0 Then
                 closeconnections()
             Else
-                ' The bytes read are decoded before the clear and the next BeginReceive reuse the
-                ' buffer.
+                ' The bytes read are decoded before the next BeginReceive reuses the buffer.
                 Dim readdata As String = Encoding.ASCII.GetString(receivebuffer, 0, readbytes)
                 Dim status As String
                 Dim pos As Object
-                ' Zeroed so that bytes from a longer earlier reply do not show behind a shorter
-                ' one.
-                Array.Clear(receivebuffer, 0, 512)
                 Try
                     TCP_client.BeginReceive(receivebuffer, 0, 512, SocketFlags.None, AddressOf callback_readdata, TCP_client)
                 Catch exce As Exception
