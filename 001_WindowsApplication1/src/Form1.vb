@@ -40,7 +40,7 @@ Public Class Form1
 
 #Region "Funktionen"
 
-    Private Sub connect_enable()  'Formmanipulationsroutine, im Haupt-KPI-Thread aufgerufen, siehe *Calls
+    Private Sub connect_enable()  'Formmanipulationsroutine, im Haupt-GUI-Thread aufgerufen, siehe *Calls
         bt_connect.Enabled = False
         gb_io.Enabled = True
         bt_disconnect.Enabled = True
@@ -48,7 +48,7 @@ Public Class Form1
         ToolStripStatusLabel1.Text = "Connected to " & tb_ip.Text & " : " & tb_port.Text
     End Sub
 
-    Private Sub disconnect_enable()  'Formmanipulationsroutine, im Haupt-KPI-Thread aufgerufen, siehe *Calls
+    Private Sub disconnect_enable()  'Formmanipulationsroutine, im Haupt-GUI-Thread aufgerufen, siehe *Calls
         bt_connect.Enabled = True
         gb_io.Enabled = False
         bt_disconnect.Enabled = False
@@ -88,8 +88,8 @@ Public Class Form1
 
             bt_connect.Enabled = False
             Try
-                Dim IPlocalEndPoint As New IPEndPoint(IPAddress.Parse(tb_ip.Text), CInt(Val(tb_port.Text)))
-                TCP_client.BeginConnect(IPlocalEndPoint, AddressOf callback_connect, TCP_client)
+                Dim remoteEndPoint As New IPEndPoint(IPAddress.Parse(tb_ip.Text), CInt(Val(tb_port.Text)))
+                TCP_client.BeginConnect(remoteEndPoint, AddressOf callback_connect, TCP_client)
             Catch ex As Exception
                 closeconnections()
             End Try
@@ -104,7 +104,7 @@ Public Class Form1
         Try
             TCP_client.EndConnect(ar)
             Me.Invoke(connectenable) 'Verbindungsbutton auf enabled=false, geschieht im hauptthread
-            TCP_client.BeginReceive(receivebuffer, 0, 512, SocketFlags.None, AddressOf callback_readdata, TCP_client)
+            TCP_client.BeginReceive(receivebuffer, 0, receivebuffer.Length, SocketFlags.None, AddressOf callback_readdata, TCP_client)
         Catch ex As Exception
             closeconnections()
             Me.Invoke(New MethodInvoker(Sub() StatusBar1.Text = "error on connecting"))
@@ -127,10 +127,10 @@ Public Class Form1
                 closeconnections()
                 Exit Sub 'Thread terminieren abnehmen
             Else
-                temps = System.Text.Encoding.ASCII.GetString(receivebuffer, 0, receivebuffer.Length) 'ok
-                Array.Clear(receivebuffer, 0, 512)
+                temps = System.Text.Encoding.ASCII.GetString(receivebuffer, 0, receivebuffer.Length)
+                Array.Clear(receivebuffer, 0, receivebuffer.Length)
                 Try
-                    TCP_client.BeginReceive(receivebuffer, 0, 512, SocketFlags.None, AddressOf callback_readdata, TCP_client)
+                    TCP_client.BeginReceive(receivebuffer, 0, receivebuffer.Length, SocketFlags.None, AddressOf callback_readdata, TCP_client)
                     'Datenlesen endlos realisieren
                 Catch ex As Exception
                     closeconnections()
@@ -169,9 +169,9 @@ Public Class Form1
                             IOState.countervalue1 = CLng(Mid(temps, 10))
                         End If
                         If Mid(temps, 8, 1) = ";" Then
-                            Dim un As Object = InStr(9, temps, ";")
-                            IOState.countervalue0 = CLng(Val(Mid(temps, 9, CInt(un - 9))))
-                            IOState.countervalue1 = CLng(Val(Mid(temps, un + 1)))
+                            Dim pos As Integer = InStr(9, temps, ";")
+                            IOState.countervalue0 = CLng(Val(Mid(temps, 9, pos - 9)))
+                            IOState.countervalue1 = CLng(Val(Mid(temps, pos + 1)))
 
                         End If
                     End If
