@@ -27,8 +27,8 @@ Partial Public Class Form1
             ' pending.
             bt_connect.Enabled = False
             Try
-                Dim newevent As New IPEndPoint(Net.IPAddress.Parse(tb_ip.Text), CInt(Val(tb_port.Text)))
-                TCP_client.BeginConnect(newevent, AddressOf callback_connect, TCP_client)
+                Dim remoteEndPoint As New IPEndPoint(IPAddress.Parse(tb_ip.Text), CInt(Val(tb_port.Text)))
+                TCP_client.BeginConnect(remoteEndPoint, AddressOf callback_connect, TCP_client)
             Catch exce As Exception
                 closeconnections()
                 MessageBox.Show(exce.Message, "Socket Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -57,7 +57,7 @@ Partial Public Class Form1
             TCP_client.EndConnect(ar)
             ' This arms the first receive, and each callback_readdata arms the next, so one
             ' receive is pending for as long as the link lasts.
-            TCP_client.BeginReceive(receivebuffer, 0, 512, SocketFlags.None, AddressOf callback_readdata, TCP_client)
+            TCP_client.BeginReceive(receivebuffer, 0, receivebuffer.Length, SocketFlags.None, AddressOf callback_readdata, TCP_client)
         Catch exce As Exception
             closeconnections()
             StatusBar1.Text = "error on connecting"
@@ -66,7 +66,7 @@ Partial Public Class Form1
 
     Private Sub sendcommand(ByVal sendstring As String)
         ' Encoding.ASCII turns any non-ASCII character, such as one in the password, into "?".
-        Dim sendbyte As [Byte]() = Encoding.ASCII.GetBytes(sendstring)
+        Dim sendbyte As Byte() = Encoding.ASCII.GetBytes(sendstring)
         Try
             TCP_client.Send(sendbyte)
         Catch exce As Exception
@@ -94,9 +94,9 @@ Partial Public Class Form1
                 ' The bytes read are decoded before the next BeginReceive reuses the buffer.
                 Dim readdata As String = Encoding.ASCII.GetString(receivebuffer, 0, readbytes)
                 Dim status As String
-                Dim pos As Object
+                Dim pos As Integer
                 Try
-                    TCP_client.BeginReceive(receivebuffer, 0, 512, SocketFlags.None, AddressOf callback_readdata, TCP_client)
+                    TCP_client.BeginReceive(receivebuffer, 0, receivebuffer.Length, SocketFlags.None, AddressOf callback_readdata, TCP_client)
                 Catch exce As Exception
                     closeconnections()
                 End Try
