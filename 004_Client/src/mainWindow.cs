@@ -432,8 +432,8 @@ namespace Client
         {
             // Requests are sent as ASCII with no line terminator. Completion is handled in
             // sendCallback.
-            byte[] buffer = Encoding.ASCII.GetBytes(data);
-            client.BeginSend(buffer, 0, buffer.Length, SocketFlags.None, new AsyncCallback(sendCallback), client);        
+            byte[] byteData = Encoding.ASCII.GetBytes(data);
+            client.BeginSend(byteData, 0, byteData.Length, SocketFlags.None, new AsyncCallback(sendCallback), client);        
         }
         private void sendCallback(IAsyncResult ar)
         {
@@ -443,30 +443,30 @@ namespace Client
             {
                 Socket conn = (Socket)ar.AsyncState;
                 // Send errors are only reported in the status bar; nothing is retried.
-                int sent = conn.EndSend(ar);
+                conn.EndSend(ar);
             }
-            catch (System.Exception excep) { statusBar.Text = "Error by sending"; }
+            catch (System.Exception) { statusBar.Text = "Error by sending"; }
         }
 
         //Receive data calls calls receiveCallback when successfull
         private void receiveCallback(IAsyncResult ar)
         {
             if (InvokeRequired) { Invoke(new AsyncCallback(receiveCallback), ar); return; }
-            int rcv_error;
+            int bytesRead;
             try
             {
                 rcv = string.Empty;
-                rcv_error = client.EndReceive(ar);
-                rcv = Encoding.ASCII.GetString(buffer, 0, rcv_error);
+                bytesRead = client.EndReceive(ar);
+                rcv = Encoding.ASCII.GetString(buffer, 0, bytesRead);
                 // The receive is re-armed before parsing so the next reply is caught. At most 255
                 // bytes of the 256-byte buffer are filled per read.
                 client.BeginReceive(buffer, 0, 255, SocketFlags.None, new AsyncCallback(receiveCallback), client);
             }
-            catch (System.Exception excep) { rcv_error = 0; }
+            catch (System.Exception) { bytesRead = 0; }
             // Zero bytes read means the peer has closed. A failed EndReceive is handled the same
             // way. Disconnecting only while the socket still reports Connected avoids closing
             // twice.
-            if ((rcv_error == 0) && (client.Connected))
+            if ((bytesRead == 0) && (client.Connected))
             {
                 disconnect();
             }
@@ -512,7 +512,7 @@ namespace Client
                                 readAndClearCounter(rcv.Substring(8));
                         }
                     }
-                    catch (System.Exception excep) { }
+                    catch (System.Exception) { }
                 }
             }
         }
@@ -535,7 +535,7 @@ namespace Client
                 // Receiving starts only once the connection has completed.
                 client.BeginReceive(buffer, 0, 255, SocketFlags.None, new AsyncCallback(receiveCallback), client);
             }
-            catch (System.Exception excep) { disconnect(); statusBar.Text = "Error by connecting!"; }
+            catch (System.Exception) { disconnect(); statusBar.Text = "Error by connecting!"; }
         }
         //Connection Control//
         private void bt_Connect_Click(object sender, System.EventArgs e)
@@ -560,7 +560,7 @@ namespace Client
                 }
                 else statusBar.Text = "IP and Port needed!";
             }
-            catch (System.Exception excep) { statusBar.Text = "Connection not possible!"; }
+            catch (System.Exception) { statusBar.Text = "Connection not possible!"; }
         }
         private void disconnect()
         {
@@ -575,7 +575,7 @@ namespace Client
                 bt_Disconnect.Enabled = false;
                 bt_Connect.Enabled = true;
             }
-            catch (System.Exception excep) { statusBar.Text = "Not able to disconnect!"; }
+            catch (System.Exception) { statusBar.Text = "Not able to disconnect!"; }
         }
         private void bt_Disconnect_Click(object sender, System.EventArgs e)
         {
@@ -651,7 +651,7 @@ namespace Client
                 }
                 else statusBar.Text = "Only positiv Integer allowed!";
             }
-            catch (System.Exception excep) { statusBar.Text = "Only positiv Integer allowed!"; }
+            catch (System.Exception) { statusBar.Text = "Only positiv Integer allowed!"; }
 
         }
 
