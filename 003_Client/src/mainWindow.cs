@@ -457,7 +457,7 @@ namespace Client
 			int bytesRead;
 			try
 			{
-				rcv = System.String.Empty;
+				rcv = string.Empty;
 				bytesRead = client.EndReceive(ar);
 				rcv = System.Text.Encoding.ASCII.GetString(buffer,0,bytesRead);
 				client.BeginReceive(buffer,0,255,SocketFlags.None, new AsyncCallback(receiveCallback), client);
